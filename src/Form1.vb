@@ -120,15 +120,13 @@ Public Class Form1
                                 Case &H9004
                                     .SubItems(5).Text = Cdx(S1)
                             End Select
-                            St = New System.IO.FileInfo(File1)
-
-                            .SubItems(6).Text = Cdx(St.CreationTime.ToString)
-                            .SubItems(7).Text = Cdx(St.LastWriteTime.ToString)
-                            .SubItems(8).Text = Cdx(St.LastAccessTime.ToString)
-
                         End If
 
                     Next
+                    St = New System.IO.FileInfo(File1)
+                    .SubItems(6).Text = Cdx(St.CreationTime.ToString)
+                    .SubItems(7).Text = Cdx(St.LastWriteTime.ToString)
+                    .SubItems(8).Text = Cdx(St.LastAccessTime.ToString)
                     ' Disposing releases the lock GDI+ keeps on the source file while a Bitmap is
                     ' open.
                     Bmp.Dispose()
@@ -726,7 +724,6 @@ Public Class Form1
 
                 If SubMo.Mode = 0 Then
 
-                    If j = 1 Then Return True
                     d1 = SubMo.TimesX2(C3.Text, C4.Text)
 
                     If d1 = "-999" Then
@@ -739,7 +736,6 @@ Public Class Form1
                     SubMo.EdTme(1) = Format(Val(EdTme(1)), "00")
                     d1 = MonthCalendar1.SelectionRange.Start & " " & d1 & ":" & Ra.Next(10, 50).ToString
 
-                    If j = 2 Then Return True
                     ' The smaller of TimeL and TimeH is the minimum gap every row gets, so the two
                     ' settings may be stored in either order.
                     TmpLI = IIf(SubMo.TimeL < SubMo.TimeH, SubMo.TimeL, SubMo.TimeH)
