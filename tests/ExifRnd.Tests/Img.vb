@@ -18,6 +18,12 @@ Module Img
         Return FileN
     End Function
 
+    ''' <summary>PNGs of the given names, all in one new folder.</summary>
+    Function Pngs(ByVal ParamArray Names() As String) As String()
+        Dim D As String = NewDir()
+        Return Names.Select(Function(N) Png(Path.Combine(D, N))).ToArray
+    End Function
+
     Function Jpeg(ByVal FileN As String, ByVal Stamp As String) As String
         Dim Ms As New MemoryStream
         Using B As New Bitmap(32, 32)

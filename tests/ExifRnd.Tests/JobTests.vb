@@ -22,7 +22,7 @@ Public Class JobTests
         Jpeg(Path.Combine(D, "sub", "a.jpg"), "2020:01:02 03:04:05")
         Dim Note = Path.Combine(D, "note.txt")
         File.WriteAllText(Note, "not an image")
-        Dim P = Png(Path.Combine(NewDir(), "b.png"))
+        Dim P = Pngs("b.png")(0)
         Dim F = Open()
         Drop(F, D, P, Note)
         Assert.Equal(2, F.ListView1.Items.Count)
@@ -60,15 +60,14 @@ Public Class JobTests
 
     <Fact>
     Public Sub ArrowsMoveTheSelectedRowAndClearEmptiesTheList()
-        Dim D = NewDir()
         Dim F = Open()
-        Drop(F, Png(Path.Combine(D, "a.png")), Png(Path.Combine(D, "b.png")), Png(Path.Combine(D, "c.png")))
+        Drop(F, Pngs("a.png", "b.png", "c.png"))
         F.ListView1.Items(0).Selected = True
         F.Button3.PerformClick()
         F.Button3.PerformClick()
-        Assert.Equal("b.png c.png a.png", String.Join(" ", F.ListView1.Items.Cast(Of ListViewItem).Select(Function(I) I.Text)))
+        Assert.Equal("b.png c.png a.png", Order(F))
         F.Button2.PerformClick()
-        Assert.Equal("b.png a.png c.png", String.Join(" ", F.ListView1.Items.Cast(Of ListViewItem).Select(Function(I) I.Text)))
+        Assert.Equal("b.png a.png c.png", Order(F))
         Assert.Equal("a.png", F.ListView1.SelectedItems(0).Text)
         F.リストのクリアToolStripMenuItem.PerformClick()
         Assert.Equal(0, F.ListView1.Items.Count)
@@ -79,7 +78,7 @@ Public Class JobTests
     <Fact>
     Public Sub ClickingARowShowsItsImage()
         Dim F = Open()
-        Drop(F, Png(Path.Combine(NewDir(), "a.png")))
+        Drop(F, Pngs("a.png")(0))
         F.ListView1.Items(0).Selected = True
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(F.ListView1, {EventArgs.Empty})
         Assert.Equal(New Size(32, 32), F.PictureBox1.Image.Size)
@@ -88,9 +87,8 @@ Public Class JobTests
 
     <Fact>
     Public Sub TargetTimesChainGapsFromTheStart()
-        Dim D = NewDir()
         Dim F = Open()
-        Drop(F, Png(Path.Combine(D, "a.png")), Png(Path.Combine(D, "b.png")), Png(Path.Combine(D, "c.png")))
+        Drop(F, Pngs("a.png", "b.png", "c.png"))
         F.C1.Text = "09"
         F.C2.Text = "30"
         F.Button4.PerformClick()
@@ -113,7 +111,7 @@ Public Class JobTests
         F.C1.Text = "09"
         F.C2.Text = "30"
         F.Button4.PerformClick()
-        Drop(F, Png(Path.Combine(NewDir(), "b.png")))
+        Drop(F, Pngs("b.png")(0))
         Dim Want = Target(F, 0)
         F.FolderBrowserDialog1.SelectedPath = Out
         Answer(AddressOf Accept)
@@ -137,7 +135,7 @@ Public Class JobTests
     <Fact>
     Public Sub StopEndsAWriteAndBringsTheButtonsBack()
         Dim F = Open()
-        Drop(F, Png(Path.Combine(NewDir(), "a.png")))
+        Drop(F, Pngs("a.png")(0))
         F.C1.Text = "09"
         F.C2.Text = "30"
         F.Button4.PerformClick()

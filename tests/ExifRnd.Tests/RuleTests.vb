@@ -53,9 +53,8 @@ Public Class RuleTests
     <InlineData(2)>
     <InlineData(4)>
     Public Sub EndFirstModeSpreadsRowsFromStartToEnd(ByVal N As Integer)
-        Dim D = NewDir()
         Dim F = Open()
-        Drop(F, Enumerable.Range(0, N).Select(Function(I) Png(Path.Combine(D, I & ".png"))).ToArray)
+        Drop(F, Pngs(Enumerable.Range(0, N).Select(Function(I) I & ".png").ToArray))
         SubMo.Mode = 0
         F.C1.Text = "09" : F.C2.Text = "30" : F.C3.Text = "11" : F.C4.Text = "00"
         F.Button4.PerformClick()
@@ -83,7 +82,7 @@ Public Class RuleTests
     <Fact>
     Public Sub StartOutsideTheRangesIsRefused()
         Dim F = Open()
-        Drop(F, Png(Path.Combine(NewDir(), "a.png")))
+        Drop(F, Pngs("a.png")(0))
         F.C1.Text = "17"
         F.C2.Text = "00"
         Dim Msg As String = ""
@@ -99,9 +98,8 @@ Public Class RuleTests
 
     <Fact>
     Public Sub SettingsChangeModeGapsAndRanges()
-        Dim D = NewDir()
         Dim F = Open()
-        Drop(F, Png(Path.Combine(D, "a.png")), Png(Path.Combine(D, "b.png")))
+        Drop(F, Pngs("a.png", "b.png"))
         Dim Shown As String = ""
         Answer(Sub(Fm)
                    Dim S = CType(Fm, Setting)

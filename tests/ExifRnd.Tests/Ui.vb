@@ -56,6 +56,10 @@ Module Ui
         Return F.ListView1.Items(Row).SubItems(C).Text
     End Function
 
+    Function Order(ByVal F As ExifRnd.Form1) As String
+        Return String.Join(" ", F.ListView1.Items.Cast(Of ListViewItem).Select(Function(I) I.Text))
+    End Function
+
     Function Target(ByVal F As ExifRnd.Form1, ByVal Row As Integer) As Date
         Return Date.Parse(Col(F, Row, 2))
     End Function
