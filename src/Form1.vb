@@ -146,8 +146,8 @@ Public Class Form1
         End Try
     End Sub
     Private Function Ext(ByVal Files As String, ByVal SvFile As String, ByVal Time As Date, ByRef Msg As String) As Boolean
+        Dim Bmp As Bitmap = Nothing
         Try
-            Dim Bmp As Bitmap
             Dim TimeS As String
             Dim Sy As IO.FileInfo
             Dim i As Integer
@@ -170,10 +170,8 @@ Public Class Form1
 
             Bmp = New Bitmap(Files)
 
-            ' This turns the culture's date text into the Exif shape. For example, "Y/M/D h:m:s"
-            ' becomes "Y:M:D h:m:s". The result therefore depends on the current culture's date
-            ' format.
-            TimeS = Replace(Time.ToString, "/", ":")
+            ' Exif wants the fixed, zero-padded shape "YYYY:MM:DD HH:MM:SS", whatever the culture.
+            TimeS = Time.ToString("yyyy:MM:dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
 
 
             For i = 0 To Bmp.PropertyItems.Length - 1
@@ -219,6 +217,7 @@ Public Class Form1
             Msg = "想定外のエラー"
             Return False
         Finally
+            If Bmp IsNot Nothing Then Bmp.Dispose()
         End Try
     End Function
 
@@ -241,6 +240,7 @@ Public Class Form1
             ListView1.Enabled = False
             Application.DoEvents()
 
+            i = 1
             For Each File1 As String In Fnm
                 If File.Exists(File1) = True AndAlso IsBmp(File1) = True Then Fls.Add(File1)
                 Application.DoEvents()
@@ -451,14 +451,20 @@ Public Class Form1
     Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.Click
         Dim FileX As String
         Dim fs As FileStream
+        Dim Old As Image
         With ListView1
             If .SelectedItems.Count = 0 Then Exit Sub
             FileX = .SelectedItems(0).SubItems(1).Text
             If File.Exists(FileX) = False Then Exit Sub
 
             fs = New FileStream(FileX, FileMode.Open, FileAccess.Read)
-            PictureBox1.Image = Image.FromStream(fs)
+            ' An image read from a stream needs that stream while it lives, so the preview is a copy.
+            Old = PictureBox1.Image
+            Using Img As Image = Image.FromStream(fs)
+                PictureBox1.Image = New Bitmap(Img)
+            End Using
             fs.Close()
+            If Old IsNot Nothing Then Old.Dispose()
 
         End With
     End Sub
@@ -886,9 +892,9 @@ Public Class Form1
                                 Fi.LastAccessTime = h
                                 .SubItems(8).Text = Cdx(h)
                             End If
+                            .SubItems(9).Text = "タイムスタンプ変更"
+                            .ForeColor = Drawing.Color.Blue
                         End If
-                        .SubItems(9).Text = "タイムスタンプ変更"
-                        .ForeColor = Drawing.Color.Blue
                     End With
                 Next
             End With
@@ -932,12 +938,14 @@ Public Class Form1
                         ' (0x132).
                         Dim h As Date = Tts(.SubItems(3).Text)
 
-                        If Date.TryParse(h.ToString, h) Then
+                        ' Tts gives the default Date when the column does not convert.
+                        If h <> Nothing Then
                             .SubItems(9).Text = "タイムスタンプ変更"
                             .ForeColor = Drawing.Color.Blue
                         Else
                             .SubItems(9).Text = "タイムスタンプ変更失敗"
                             .ForeColor = Drawing.Color.Orange
+                            Continue For
                         End If
                         Fi.LastAccessTime = h
                         Fi.LastWriteTime = h

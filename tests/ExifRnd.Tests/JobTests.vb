@@ -159,12 +159,17 @@ Public Class JobTests
     <Fact>
     Public Sub TimestampMenuSetsFileTimes()
         Dim A = Jpeg(Path.Combine(NewDir(), "a.jpg"), "2020:01:02 03:04:05")
+        Dim P = Pngs("b.png")(0)
+        Dim PngTime = File.GetLastWriteTime(P)
         Dim F = Open()
-        Drop(F, A)
+        Drop(F, A, P)
         F.ToolStripMenuItem2.PerformClick()
         Assert.Equal(#1/2/2020 3:04:05 AM#, File.GetLastWriteTime(A))
         Assert.Equal(#1/2/2020 3:04:05 AM#, File.GetLastAccessTime(A))
         Assert.Equal("タイムスタンプ変更", Col(F, 0, 9))
+        ' A row without an Exif DateTime fails and keeps its file times.
+        Assert.Equal("タイムスタンプ変更失敗", Col(F, 1, 9))
+        Assert.Equal(PngTime, File.GetLastWriteTime(P))
         F.C1.Text = "10"
         F.C2.Text = "20"
         F.ファイル変更日時ToolStripMenuItem.PerformClick()
