@@ -18,7 +18,7 @@ Public Class Form1
         Button1.Text = "中断"
         Button4.Enabled = False
         Button5.Enabled = False
-        Cfg = False
+        StopRequested = False
         ListView1.ContextMenuStrip = Nothing
         ListView1.Enabled = False
         Application.DoEvents()
@@ -33,8 +33,8 @@ Public Class Form1
                     If IsBmp(File1) Then Fls.Add(File1)
                     Application.DoEvents()
                     ' Exit Sub still runs Finally, which re-enables the controls and reports the
-                    ' stop. DrowList is skipped, so nothing from this drop is added.
-                    If Cfg = True Then Exit Sub
+                    ' stop. AddRows is skipped, so nothing from this drop is added.
+                    If StopRequested = True Then Exit Sub
                     ToolStripStatusLabel1.Text = j.ToString & " / " & k.ToString & " のファイルを取り込んでいます。"
                 ElseIf Directory.Exists(File1) Then
                     Files = Directory.GetFiles(File1, "*.*", SearchOption.AllDirectories)
@@ -42,14 +42,14 @@ Public Class Form1
                     For Each File2 In Files
                         If IsBmp(File2) Then Fls.Add(File2)
                         Application.DoEvents()
-                        If Cfg = True Then Exit Sub
+                        If StopRequested = True Then Exit Sub
                         ToolStripStatusLabel1.Text = j.ToString & " - " & i.ToString & " / " & Files.Length.ToString & " のファイルを取り込んでいます。"
                         i += 1
                     Next
                 End If
                 j += 1
             Next
-            DrowList(Fls)
+            AddRows(Fls)
         Catch ex As Exception
 
         Finally
@@ -58,7 +58,7 @@ Public Class Form1
             ListView1.ContextMenuStrip = ContextMenuStrip1
             ListView1.Enabled = True
             Timer1.Enabled = True
-            If Cfg = True Then
+            If StopRequested = True Then
                 ToolStripStatusLabel1.Text = "読込処理を中断しました。"
             End If
 
@@ -75,7 +75,7 @@ Public Class Form1
     ''' Adds one row per path. The sub-item order (path, target, three Exif dates, three file times,
     ''' status) must match the column order in ListNew, because other methods index by position.
     ''' </summary>
-    Private Sub DrowList(ByVal Fls As ArrayList)
+    Private Sub AddRows(ByVal Fls As ArrayList)
         Try
             If Fls.Count = 0 Then Exit Sub
             Dim i As Integer
@@ -88,7 +88,7 @@ Public Class Form1
             For Each File1 As String In Fls
                 ToolStripStatusLabel1.Text = i.ToString & " / " & Fls.Count.ToString & " 処理中"
                 i += 1
-                If Cfg = True Then Exit Sub
+                If StopRequested = True Then Exit Sub
                 Application.DoEvents()
                 If File.Exists(File1) = False Then Continue For
 
@@ -114,19 +114,19 @@ Public Class Form1
                             S1 = S1.Trim(Chr(0))
                             Select Case P.Id
                                 Case &H132
-                                    .SubItems(3).Text = Cdx(S1)
+                                    .SubItems(3).Text = ToJapaneseDate(S1)
                                 Case &H9003
-                                    .SubItems(4).Text = Cdx(S1)
+                                    .SubItems(4).Text = ToJapaneseDate(S1)
                                 Case &H9004
-                                    .SubItems(5).Text = Cdx(S1)
+                                    .SubItems(5).Text = ToJapaneseDate(S1)
                             End Select
                         End If
 
                     Next
                     St = New System.IO.FileInfo(File1)
-                    .SubItems(6).Text = Cdx(St.CreationTime.ToString)
-                    .SubItems(7).Text = Cdx(St.LastWriteTime.ToString)
-                    .SubItems(8).Text = Cdx(St.LastAccessTime.ToString)
+                    .SubItems(6).Text = ToJapaneseDate(St.CreationTime.ToString)
+                    .SubItems(7).Text = ToJapaneseDate(St.LastWriteTime.ToString)
+                    .SubItems(8).Text = ToJapaneseDate(St.LastAccessTime.ToString)
                     ' Disposing releases the lock GDI+ keeps on the source file while a Bitmap is
                     ' open.
                     Bmp.Dispose()
@@ -136,8 +136,8 @@ Public Class Form1
         Catch ex As Exception
 
         Finally
-            ReCom()
-            If Cfg = True Then
+            FitColumns()
+            If StopRequested = True Then
                 ToolStripStatusLabel1.Text = "中断しました"
             Else
                 ToolStripStatusLabel1.Text = "読込終了"
@@ -145,7 +145,7 @@ Public Class Form1
             Timer1.Enabled = True
         End Try
     End Sub
-    Private Function Ext(ByVal Files As String, ByVal SvFile As String, ByVal Time As Date, ByRef Msg As String) As Boolean
+    Private Function SaveCopy(ByVal Files As String, ByVal SvFile As String, ByVal Time As Date, ByRef Msg As String) As Boolean
         Dim Bmp As Bitmap = Nothing
         Try
             Dim TimeS As String
@@ -162,8 +162,8 @@ Public Class Form1
                 Msg = "ファイルがありません"
                 Return False
             End If
-            ' Tdn may change YMI to a free "(n)" name so an existing file is not overwritten.
-            If Tdn(YMI) = False Then
+            ' FreeName may change YMI to a free "(n)" name so an existing file is not overwritten.
+            If FreeName(YMI) = False Then
                 Msg = "ファイル名称が不正です。"
                 Return False
             End If
@@ -209,7 +209,7 @@ Public Class Form1
                 .LastWriteTime = Time
                 .LastAccessTime = Time
             End With
-            ' On success Msg carries the final path, which Tdn may have renumbered. GoDate uses it
+            ' On success Msg carries the final path, which FreeName may have renumbered. GoDate uses it
             ' to point the row at the copy.
             Msg = YMI
             Return True
@@ -235,7 +235,7 @@ Public Class Form1
                 Fnm = .FileNames
             End With
             Button1.Text = "中断"
-            Cfg = False
+            StopRequested = False
             ListView1.ContextMenuStrip = Nothing
             ListView1.Enabled = False
             Application.DoEvents()
@@ -244,18 +244,18 @@ Public Class Form1
             For Each File1 As String In Fnm
                 If File.Exists(File1) = True AndAlso IsBmp(File1) = True Then Fls.Add(File1)
                 Application.DoEvents()
-                If Cfg = True Then Exit Sub
+                If StopRequested = True Then Exit Sub
                 ToolStripStatusLabel1.Text = i.ToString & " / " & Fnm.Length.ToString & " のファイルを取り込んでいます。"
                 i += 1
             Next
-            DrowList(Fls)
+            AddRows(Fls)
         Catch ex As Exception
 
         Finally
             ListView1.ContextMenuStrip = ContextMenuStrip1
             ListView1.Enabled = True
             Timer1.Enabled = True
-            If Cfg = True Then
+            If StopRequested = True Then
                 ToolStripStatusLabel1.Text = "読込処理を中断しました。"
             End If
         End Try
@@ -278,7 +278,7 @@ Public Class Form1
             Files = Directory.GetFiles(TmpDir, "*.*", SearchOption.AllDirectories)
             i = 1
             Button1.Text = "中断"
-            Cfg = False
+            StopRequested = False
             ListView1.ContextMenuStrip = Nothing
             ListView1.Enabled = False
             Application.DoEvents()
@@ -286,25 +286,25 @@ Public Class Form1
             For Each File1 In Files
                 If File.Exists(File1) = True AndAlso IsBmp(File1) = True Then Fls.Add(File1)
                 Application.DoEvents()
-                If Cfg = True Then Exit Sub
+                If StopRequested = True Then Exit Sub
 
                 ToolStripStatusLabel1.Text = i.ToString & " / " & Files.Length.ToString & " のファイルを取り込んでいます。"
                 i += 1
             Next
-            DrowList(Fls)
+            AddRows(Fls)
         Catch ex As Exception
 
         Finally
             ListView1.ContextMenuStrip = ContextMenuStrip1
             ListView1.Enabled = True
             Timer1.Enabled = True
-            If Cfg = True Then
+            If StopRequested = True Then
                 ToolStripStatusLabel1.Text = "読込処理を中断しました。"
             End If
         End Try
     End Sub
     Dim GoTime() As Date
-    Dim Cfg As Boolean
+    Dim StopRequested As Boolean
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Ds As Date
         Dim i As Integer
@@ -340,7 +340,7 @@ Public Class Form1
         End With
         C4.Text = Format(Ds.Minute, "00")
 
-        ' These values are set before any DteA call. TimeL and TimeH are the gap bounds in
+        ' These values are set before any SetTargetTimes call. TimeL and TimeH are the gap bounds in
         ' seconds, and Mode 1 must match the Label7 text below and the Mode 1 branch in
         ' Button5_Click.
         SubMo.TimeL = 32
@@ -359,7 +359,7 @@ Public Class Form1
 
     ''' <summary>
     ''' Button1's caption doubles as state. "撮影時間変更" means idle, and any other caption means a run
-    ''' is active, so a click sets Cfg to request a stop.
+    ''' is active, so a click sets StopRequested to request a stop.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
@@ -368,14 +368,14 @@ Public Class Form1
             Button1.Text = "中断"
             Button4.Enabled = False
             Button5.Enabled = False
-            Cfg = False
+            StopRequested = False
             GoDate()
         Else
             Button1.Text = "中断処置中"
             Button1.Enabled = False
-            ' Cfg is polled by the loops between their Application.DoEvents calls, which is what
+            ' StopRequested is polled by the loops between their Application.DoEvents calls, which is what
             ' lets this click be handled mid-run.
-            Cfg = True
+            StopRequested = True
         End If
 
     End Sub
@@ -448,7 +448,7 @@ Public Class Form1
         ListView1.Height = Me.Height - 100
     End Sub
 
-    Private Sub ListView1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.Click
+    Private Sub ListView1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ListView1.Click
         Dim FileX As String
         Dim fs As FileStream
         Dim Old As Image
@@ -489,10 +489,10 @@ Public Class Form1
             End With
         End With
 
-        ReCom()
+        FitColumns()
     End Sub
 
-    Private Sub ReCom()
+    Private Sub FitColumns()
         Dim i As Integer
 
         With ListView1
@@ -530,7 +530,7 @@ Public Class Form1
                     Application.DoEvents()
                     ' Exit Sub inside Try still runs Finally, so the timer, status text and column
                     ' sizes are always restored.
-                    If Cfg = True Then Exit Sub
+                    If StopRequested = True Then Exit Sub
                     With .Items(i)
                         If DateTime.TryParse(.SubItems(2).Text, GTm) = False Then
                             .SubItems(9).Text = "日付が不正です。変更時間取得してください。"
@@ -539,7 +539,7 @@ Public Class Form1
                         End If
                     End With
 
-                    If Ext(.Items(i).SubItems(1).Text, IO.Path.Combine(Fo, Path.GetFileName(ListView1.Items(i).SubItems(1).Text)), GTm, GMsg) = True Then
+                    If SaveCopy(.Items(i).SubItems(1).Text, IO.Path.Combine(Fo, Path.GetFileName(ListView1.Items(i).SubItems(1).Text)), GTm, GMsg) = True Then
                         With .Items(i)
                             ' After a successful save the row points at the new copy, so later
                             ' actions apply to the copy and not to the source.
@@ -547,7 +547,7 @@ Public Class Form1
                             .SubItems(1).Text = GMsg
 
                             For j = 3 To 8
-                                .SubItems(j).Text = Cdx(GTm)
+                                .SubItems(j).Text = ToJapaneseDate(GTm)
                             Next
                             .SubItems(9).Text = "正常終了"
                             .ForeColor = Drawing.Color.Green
@@ -561,9 +561,9 @@ Public Class Form1
         Catch ex As Exception
 
         Finally
-            ReCom()
+            FitColumns()
             Timer1.Enabled = True
-            If Cfg = True Then
+            If StopRequested = True Then
                 ToolStripStatusLabel1.Text = "中断しました"
             Else
                 ToolStripStatusLabel1.Text = "処理終了"
@@ -572,11 +572,11 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' This reverses Cdx: "Y年 M月 D日 h時 m分 s秒" becomes "Y/M/D h:m:s". The replacements include the
-    ''' trailing spaces that Cdx emits. If the result does not convert to a Date, the Catch falls
+    ''' This reverses ToJapaneseDate: "Y年 M月 D日 h時 m分 s秒" becomes "Y/M/D h:m:s". The replacements include the
+    ''' trailing spaces that ToJapaneseDate emits. If the result does not convert to a Date, the Catch falls
     ''' through and the default Date value is returned.
     ''' </summary>
-    Private Function Tts(ByVal TimeX As String) As Date
+    Private Function ParseJapaneseDate(ByVal TimeX As String) As Date
         Try
             Dim TmpDate As String
             TmpDate = TimeX
@@ -595,7 +595,7 @@ Public Class Form1
     ''' "IMG(2).jpg" is tried as "IMG(1).jpg", "IMG(2).jpg" and so on rather than "IMG(2)(1).jpg".
     ''' It gives up with False once i reaches 9999, and also on any exception.
     ''' </summary>
-    Private Function Tdn(ByRef DaName As String) As Boolean
+    Private Function FreeName(ByRef DaName As String) As Boolean
         Try
             Dim DaNa As String
             Dim FNam As String
@@ -629,7 +629,7 @@ Public Class Form1
     ''' The input comes back unchanged unless it has exactly one space, three date parts and three
     ''' time parts. A culture string with an AM/PM marker therefore passes through as is.
     ''' </summary>
-    Private Function Cdx(ByVal Datas As String) As String
+    Private Function ToJapaneseDate(ByVal Datas As String) As String
         Dim D1 As String()
         Dim D2 As String()
         Dim Rt As String
@@ -668,7 +668,7 @@ Public Class Form1
         Sm = New Setting
         Sm.ShowDialog()
         ' Label7 is refreshed from SubMo.Mode after the dialog closes; its texts must stay in step
-        ' with the modes handled in DteA.
+        ' with the modes handled in SetTargetTimes.
         If SubMo.Mode = 1 Then
             Label7.Text = "ずらす時間優先です。" & vbLf & "撮影終了時刻は" & vbLf & "自動で決まります。"
         ElseIf SubMo.Mode = 0 Then
@@ -678,7 +678,7 @@ Public Class Form1
         End If
     End Sub
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        DteA()
+        SetTargetTimes()
     End Sub
 
     ''' <summary>
@@ -687,7 +687,7 @@ Public Class Form1
     ''' keeps each photo's original time of day from column 4 but uses the calendar date. It returns
     ''' False on any stop, and Finally still re-sizes the columns.
     ''' </summary>
-    Private Function DteA() As Boolean
+    Private Function SetTargetTimes() As Boolean
         Try
             Dim h As DateTime
             Dim StTme() As String
@@ -787,10 +787,10 @@ Public Class Form1
                             SubMo.ErrMsg("この日付は存在しません。")
                             Return False
                         End If
-                        .Items(i).SubItems(2).Text = Cdx(h.ToString)
+                        .Items(i).SubItems(2).Text = ToJapaneseDate(h.ToString)
                     Next
                     ' Row 0 is written last, with the start time built before the loop.
-                    .Items(0).SubItems(2).Text = Cdx(TMP)
+                    .Items(0).SubItems(2).Text = ToJapaneseDate(TMP)
 
                 ElseIf SubMo.Mode = 1 Then
 
@@ -818,21 +818,21 @@ Public Class Form1
                             SubMo.ErrMsg("この日付は存在しません。")
                             Return False
                         End If
-                        .Items(i).SubItems(2).Text = Cdx(h.ToString)
+                        .Items(i).SubItems(2).Text = ToJapaneseDate(h.ToString)
                     Next
                     ' In this mode the end time is an output, so the last generated time is shown
                     ' in the end-time boxes.
                     C3.Text = Format(h.Hour, "00")
                     C4.Text = Format(h.Minute, "00")
-                    .Items(0).SubItems(2).Text = Cdx(TMP)
+                    .Items(0).SubItems(2).Text = ToJapaneseDate(TMP)
                 Else
 
                     For i = 0 To j - 1
                         With .Items(i)
-                            ' Tts returns a Date, and assigning it to TSs turns it back into text
+                            ' ParseJapaneseDate returns a Date, and assigning it to TSs turns it back into text
                             ' in the current culture. The split below expects exactly a date part
                             ' and a time part, and only the time part is kept.
-                            TSs = Tts(.SubItems(4).Text)
+                            TSs = ParseJapaneseDate(.SubItems(4).Text)
                             TmpSt = TSs.Split(" ")
                             If TmpSt.Length <> 2 Then
                                 SubMo.ErrMsg("Exif情報が壊れています。")
@@ -843,7 +843,7 @@ Public Class Form1
                                 SubMo.ErrMsg("この日付は存在しません。")
                                 Return False
                             End If
-                            .SubItems(2).Text = Cdx(h.ToString)
+                            .SubItems(2).Text = ToJapaneseDate(h.ToString)
                         End With
                     Next
                 End If
@@ -854,7 +854,7 @@ Public Class Form1
         Catch ex As Exception
             Return False
         Finally
-            ReCom()
+            FitColumns()
         End Try
     End Function
 
@@ -863,7 +863,7 @@ Public Class Form1
     ''' every listed file that exists. Only the timestamps chosen by the flags are written to the
     ''' source files.
     ''' </summary>
-    Private Sub Csp(ByVal Cr As Boolean, ByVal Lw As Boolean, ByVal La As Boolean)
+    Private Sub SetFileTimes(ByVal Cr As Boolean, ByVal Lw As Boolean, ByVal La As Boolean)
         Try
             Dim h As DateTime
             Dim Fi As System.IO.FileInfo
@@ -882,15 +882,15 @@ Public Class Form1
                             Fi = New System.IO.FileInfo(.SubItems(1).Text)
                             If Cr = True Then
                                 Fi.CreationTime = h
-                                .SubItems(6).Text = Cdx(h)
+                                .SubItems(6).Text = ToJapaneseDate(h)
                             End If
                             If Lw = True Then
                                 Fi.LastWriteTime = h
-                                .SubItems(7).Text = Cdx(h)
+                                .SubItems(7).Text = ToJapaneseDate(h)
                             End If
                             If La = True Then
                                 Fi.LastAccessTime = h
-                                .SubItems(8).Text = Cdx(h)
+                                .SubItems(8).Text = ToJapaneseDate(h)
                             End If
                             .SubItems(9).Text = "タイムスタンプ変更"
                             .ForeColor = Drawing.Color.Blue
@@ -901,26 +901,26 @@ Public Class Form1
         Catch ex As Exception
 
         Finally
-            ReCom()
+            FitColumns()
         End Try
 
     End Sub
 
 
     Private Sub 全てToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 全てToolStripMenuItem.Click
-        Csp(True, True, True)
+        SetFileTimes(True, True, True)
     End Sub
 
     Private Sub ファイル変更日時ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ファイル変更日時ToolStripMenuItem.Click
-        Csp(False, True, False)
+        SetFileTimes(False, True, False)
     End Sub
 
     Private Sub ファイル作成日時ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ファイル作成日時ToolStripMenuItem.Click
-        Csp(True, False, False)
+        SetFileTimes(True, False, False)
     End Sub
 
     Private Sub 最終アクセス日時ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 最終アクセス日時ToolStripMenuItem.Click
-        Csp(False, False, True)
+        SetFileTimes(False, False, True)
     End Sub
 
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
@@ -936,9 +936,9 @@ Public Class Form1
                         Fi = New System.IO.FileInfo(.SubItems(1).Text)
                         ' The three file times are all taken from the Exif DateTime column
                         ' (0x132).
-                        Dim h As Date = Tts(.SubItems(3).Text)
+                        Dim h As Date = ParseJapaneseDate(.SubItems(3).Text)
 
-                        ' Tts gives the default Date when the column does not convert.
+                        ' ParseJapaneseDate gives the default Date when the column does not convert.
                         If h <> Nothing Then
                             .SubItems(9).Text = "タイムスタンプ変更"
                             .ForeColor = Drawing.Color.Blue
@@ -951,7 +951,7 @@ Public Class Form1
                         Fi.LastWriteTime = h
                         Fi.CreationTime = h
                         For j = 6 To 8
-                            .SubItems(j).Text = Cdx(h)
+                            .SubItems(j).Text = ToJapaneseDate(h)
                         Next
                     End With
                 Next
@@ -962,7 +962,7 @@ Public Class Form1
         Catch ex As Exception
 
         Finally
-            ReCom()
+            FitColumns()
         End Try
 
     End Sub
