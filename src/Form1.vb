@@ -346,14 +346,14 @@ Public Class Form1
         SubMo.TimeL = 32
         SubMo.TimeH = 287
         SubMo.Mode = 1
-        SubMo.NullDate(0) = "09"
-        SubMo.NullDate(1) = "12"
-        SubMo.NullDate(2) = "11"
-        SubMo.NullDate(3) = "52"
-        SubMo.NullDate(4) = "13"
-        SubMo.NullDate(5) = "18"
-        SubMo.NullDate(6) = "16"
-        SubMo.NullDate(7) = "48"
+        SubMo.Ranges(0) = "09"
+        SubMo.Ranges(1) = "12"
+        SubMo.Ranges(2) = "11"
+        SubMo.Ranges(3) = "52"
+        SubMo.Ranges(4) = "13"
+        SubMo.Ranges(5) = "18"
+        SubMo.Ranges(6) = "16"
+        SubMo.Ranges(7) = "48"
         Label7.Text = "ずらす時間優先です。" & vbLf & "撮影終了時刻は" & vbLf & "自動で決まります。"
     End Sub
 
@@ -714,8 +714,8 @@ Public Class Form1
             With ListView1
                 j = .Items.Count
                 If j = 0 Then Return False
-                If SubMo.NullSet() = False Then Return False
-                TMP = SubMo.TimesX(C1.Text, C2.Text)
+                If SubMo.MarkRanges() = False Then Return False
+                TMP = SubMo.NextTok(C1.Text, C2.Text)
                 If TMP = "-999" Then
                     SubMo.ErrMsg("最初の時間が有効な時間内にありません。")
                     Return False
@@ -730,7 +730,7 @@ Public Class Form1
 
                 If SubMo.Mode = 0 Then
 
-                    d1 = SubMo.TimesX2(C3.Text, C4.Text)
+                    d1 = SubMo.LastTok(C3.Text, C4.Text)
 
                     If d1 = "-999" Then
                         SubMo.ErrMsg("最後の時間が有効な時間内にありません。")
@@ -775,7 +775,7 @@ Public Class Form1
                         h = h.AddSeconds(Tlen)
                         ' h is rebuilt from the calendar date plus the checked hour and minute, so
                         ' the next gap is added to the value that was actually written.
-                        d2 = SubMo.TimesX1(h.Hour.ToString, h.Minute.ToString)
+                        d2 = SubMo.NextHok(h.Hour.ToString, h.Minute.ToString)
                         d3 = h.Second.ToString
 
                         If d2 = "-999" Then
@@ -807,7 +807,7 @@ Public Class Form1
                         h = h.AddSeconds(Ra.Next(TmpLI, TmpHI))
                         tms = h.Hour.ToString
                         Ems = h.Minute.ToString
-                        d2 = SubMo.TimesX1(tms, Ems)
+                        d2 = SubMo.NextHok(tms, Ems)
                         d3 = h.Second.ToString
                         If d2 = "-999" Then
                             SubMo.ErrMsg("撮影可能時間内に収まりませんでした。" & vbLf & "撮影開始を早くするか、スパンを調整してください。")

@@ -15,23 +15,23 @@ Public Class Setting
         TextBox1.Text = SubMo.TimeL.ToString
         TextBox2.Text = SubMo.TimeH.ToString
         For i = 0 To 7
-            Tx(i).Text = SubMo.NullDate(i)
+            Tx(i).Text = SubMo.Ranges(i)
         Next
     End Sub
 
     ''' <summary>
-    ''' The ranges are tried with NullSet first; when it fails the earlier values are put back and
+    ''' The ranges are tried with MarkRanges first; when it fails the earlier values are put back and
     ''' the dialog stays open. Cancel (Button2) closes without storing anything.
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim Old() As String
         Dim i As Integer
-        Old = SubMo.NullDate.Clone
+        Old = SubMo.Ranges.Clone
         For i = 0 To 7
-            SubMo.NullDate(i) = Tx(i).Text
+            SubMo.Ranges(i) = Tx(i).Text
         Next
-        If SubMo.NullSet() = False Then
-            SubMo.NullDate = Old
+        If SubMo.MarkRanges() = False Then
+            SubMo.Ranges = Old
             SubMo.ErrMsg("有効な撮影時間が不正です。")
             Exit Sub
         End If

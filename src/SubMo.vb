@@ -10,15 +10,15 @@ Module SubMo
     ''' Two ranges of four parts each: start hour, start minute, end hour and end minute, at indexes
     ''' 0-3 and 4-7.
     ''' </summary>
-    Public NullDate(7) As String
+    Public Ranges(7) As String
     Public Tok(23, 59) As Boolean
     Public Hok(23, 59) As Boolean
 
     ''' <summary>
-    ''' Rebuilds Tok as the union of both NullDate ranges, with both ends included. Returns False if
+    ''' Rebuilds Tok as the union of both Ranges ranges, with both ends included. Returns False if
     ''' any step throws, e.g. for an hour above 23.
     ''' </summary>
-    Public Function NullSet() As Boolean
+    Public Function MarkRanges() As Boolean
         Try
             ReDim Tok(23, 59)
             Dim I As Integer = 0
@@ -29,16 +29,16 @@ Module SubMo
                 ' gives 930 < 1000. This only orders correctly with two-digit minutes. Reversed
                 ' ends are swapped, so 22:00 to 02:00 marks 02:00 through 22:00 and never wraps
                 ' past midnight.
-                If Val(NullDate(I) & NullDate(I + 1)) < Val(NullDate(I + 2) & NullDate(I + 3)) Then
-                    DTA = CInt(Val(NullDate(I)))
-                    DTB = CInt(Val(NullDate(I + 1)))
-                    DTC = CInt(Val(NullDate(I + 2)))
-                    DTD = CInt(Val(NullDate(I + 3)))
+                If Val(Ranges(I) & Ranges(I + 1)) < Val(Ranges(I + 2) & Ranges(I + 3)) Then
+                    DTA = CInt(Val(Ranges(I)))
+                    DTB = CInt(Val(Ranges(I + 1)))
+                    DTC = CInt(Val(Ranges(I + 2)))
+                    DTD = CInt(Val(Ranges(I + 3)))
                 Else
-                    DTA = CInt(Val(NullDate(I + 2)))
-                    DTB = CInt(Val(NullDate(I + 3)))
-                    DTC = CInt(Val(NullDate(I)))
-                    DTD = CInt(Val(NullDate(I + 1)))
+                    DTA = CInt(Val(Ranges(I + 2)))
+                    DTB = CInt(Val(Ranges(I + 3)))
+                    DTC = CInt(Val(Ranges(I)))
+                    DTD = CInt(Val(Ranges(I + 1)))
                 End If
                 If DTA = DTC Then
                     For J As Integer = DTB To DTD
@@ -75,7 +75,7 @@ Module SubMo
 
     End Function
     ''' <summary>
-    ''' Marks the StTme to EdTme window the same way as NullSet. It keeps only the minutes also set
+    ''' Marks the StTme to EdTme window the same way as MarkRanges. It keeps only the minutes also set
     ''' in Tok and returns their count, so Tok must be filled first.
     ''' </summary>
     Public Function Kanou() As Integer
@@ -150,11 +150,11 @@ Module SubMo
     ''' Returns the first Tok minute at or after the given hour and minute, or "-999" if none
     ''' remains that day. The hour comes out unpadded, so 9 and 5 give "9:05".
     ''' </summary>
-    Public Function TimesX(ByVal DteA As String, ByVal DteB As String) As String
-        For I As Integer = Val(DteA) To 23
+    Public Function NextTok(ByVal Hour As String, ByVal Minute As String) As String
+        For I As Integer = Val(Hour) To 23
             Dim DT, DTStart As Integer
-            If I = Val(DteA) Then
-                DTStart = CInt(Val(DteB))
+            If I = Val(Hour) Then
+                DTStart = CInt(Val(Minute))
             Else
                 DTStart = 0
             End If
@@ -169,11 +169,11 @@ Module SubMo
     ''' <summary>
     ''' Same search, over Hok.
     ''' </summary>
-    Public Function TimesX1(ByVal DteA As String, ByVal DteB As String) As String
-        For I As Integer = Val(DteA) To 23
+    Public Function NextHok(ByVal Hour As String, ByVal Minute As String) As String
+        For I As Integer = Val(Hour) To 23
             Dim DT, DTStart As Integer
-            If I = Val(DteA) Then
-                DTStart = CInt(Val(DteB))
+            If I = Val(Hour) Then
+                DTStart = CInt(Val(Minute))
             Else
                 DTStart = 0
             End If
@@ -188,11 +188,11 @@ Module SubMo
     ''' <summary>
     ''' Same search, going backward to 00:00.
     ''' </summary>
-    Public Function TimesX2(ByVal DteA As String, ByVal DteB As String) As String
-        For I As Integer = Val(DteA) To 0 Step -1
+    Public Function LastTok(ByVal Hour As String, ByVal Minute As String) As String
+        For I As Integer = Val(Hour) To 0 Step -1
             Dim DT, DTStart As Integer
-            If I = Val(DteA) Then
-                DTStart = CInt(Val(DteB))
+            If I = Val(Hour) Then
+                DTStart = CInt(Val(Minute))
             Else
                 DTStart = 59
             End If

@@ -4,12 +4,12 @@ Imports ExifRnd
 Public Class RuleTests
 
     Sub Defaults()
-        SubMo.NullDate = {"09", "12", "11", "52", "13", "18", "16", "48"}
-        Assert.True(SubMo.NullSet())
+        SubMo.Ranges = {"09", "12", "11", "52", "13", "18", "16", "48"}
+        Assert.True(SubMo.MarkRanges())
     End Sub
 
     <Fact>
-    Public Sub NullSetMarksBothRangesWithTheirEnds()
+    Public Sub MarkRangesMarksBothRangesWithTheirEnds()
         Defaults()
         For Each M In {"9:12", "11:52", "13:18", "16:48", "10:00"}
             Assert.True(SubMo.Tok(Val(M.Split(":")(0)), Val(M.Split(":")(1))), M)
@@ -18,12 +18,12 @@ Public Class RuleTests
             Assert.False(SubMo.Tok(Val(M.Split(":")(0)), Val(M.Split(":")(1))), M)
         Next
         ' Reversed ends are swapped, so the range runs from 02:00 to 22:00.
-        SubMo.NullDate(0) = "22" : SubMo.NullDate(1) = "00" : SubMo.NullDate(2) = "02" : SubMo.NullDate(3) = "00"
-        Assert.True(SubMo.NullSet())
+        SubMo.Ranges(0) = "22" : SubMo.Ranges(1) = "00" : SubMo.Ranges(2) = "02" : SubMo.Ranges(3) = "00"
+        Assert.True(SubMo.MarkRanges())
         Assert.True(SubMo.Tok(12, 0) And SubMo.Tok(2, 0) And SubMo.Tok(22, 0))
         Assert.False(SubMo.Tok(23, 0) Or SubMo.Tok(1, 59))
-        SubMo.NullDate(2) = "25"
-        Assert.False(SubMo.NullSet())
+        SubMo.Ranges(2) = "25"
+        Assert.False(SubMo.MarkRanges())
     End Sub
 
     <Theory>
@@ -43,9 +43,9 @@ Public Class RuleTests
     <InlineData("09", "30", "9:30")>
     <InlineData("11", "53", "13:18")>
     <InlineData("17", "00", "-999")>
-    Public Sub TimesXFindsTheNextValidMinute(ByVal H As String, ByVal M As String, ByVal Want As String)
+    Public Sub NextTokFindsTheNextValidMinute(ByVal H As String, ByVal M As String, ByVal Want As String)
         Defaults()
-        Assert.Equal(Want, SubMo.TimesX(H, M))
+        Assert.Equal(Want, SubMo.NextTok(H, M))
     End Sub
 
     <Theory>
@@ -115,7 +115,7 @@ Public Class RuleTests
         Assert.Equal(0, SubMo.Mode)
         Assert.Equal(100, SubMo.TimeL)
         Assert.Equal(40, SubMo.TimeH)
-        Assert.Equal("10 00 10 30 13 18 16 48", String.Join(" ", SubMo.NullDate))
+        Assert.Equal("10 00 10 30 13 18 16 48", String.Join(" ", SubMo.Ranges))
         Assert.Equal("撮影終了時間優先です。", F.Label7.Text)
         F.C1.Text = "09" : F.C2.Text = "00" : F.C3.Text = "10" : F.C4.Text = "30"
         F.Button4.PerformClick()
@@ -141,7 +141,7 @@ Public Class RuleTests
                End Sub)
         F.Button5.PerformClick()
         Assert.Equal("有効な撮影時間が不正です。", Msg)
-        Assert.Equal("09 12 11 52 13 18 16 48", String.Join(" ", SubMo.NullDate))
+        Assert.Equal("09 12 11 52 13 18 16 48", String.Join(" ", SubMo.Ranges))
         Assert.Equal(1, SubMo.Mode)
         Assert.StartsWith("ずらす時間優先です。", F.Label7.Text)
         F.Dispose()
