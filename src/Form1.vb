@@ -145,30 +145,30 @@ Public Class Form1
             Timer1.Enabled = True
         End Try
     End Sub
-    Private Function SaveCopy(ByVal Files As String, ByVal SvFile As String, ByVal Time As Date, ByRef Msg As String) As Boolean
+    Private Function SaveCopy(ByVal Source As String, ByVal SvFile As String, ByVal Time As Date, ByRef Msg As String) As Boolean
         Dim Bmp As Bitmap = Nothing
         Try
             Dim TimeS As String
-            Dim Sy As IO.FileInfo
+            Dim Fi As IO.FileInfo
             Dim i As Integer
             Dim k As Integer
             Dim Prop As PropertyItem
-            Dim YMI As String
+            Dim SavePath As String
 
             k = 1
-            YMI = SvFile
+            SavePath = SvFile
 
-            If Not File.Exists(Files) Then
+            If Not File.Exists(Source) Then
                 Msg = "ファイルがありません"
                 Return False
             End If
-            ' FreeName may change YMI to a free "(n)" name so an existing file is not overwritten.
-            If FreeName(YMI) = False Then
+            ' FreeName may change SavePath to a free "(n)" name so an existing file is not overwritten.
+            If FreeName(SavePath) = False Then
                 Msg = "ファイル名称が不正です。"
                 Return False
             End If
 
-            Bmp = New Bitmap(Files)
+            Bmp = New Bitmap(Source)
 
             ' Exif wants the fixed, zero-padded shape "YYYY:MM:DD HH:MM:SS", whatever the culture.
             TimeS = Time.ToString("yyyy:MM:dd HH:mm:ss", Globalization.CultureInfo.InvariantCulture)
@@ -199,19 +199,19 @@ Public Class Form1
 
             ' The copy is always encoded as JPEG, whatever the source format or the file
             ' extension.
-            Bmp.Save(YMI, ImageFormat.Jpeg)
+            Bmp.Save(SavePath, ImageFormat.Jpeg)
             Bmp.Dispose()
             ' The file times are set only after Save and Dispose, because writing the file would
             ' otherwise overwrite LastWriteTime.
-            Sy = New System.IO.FileInfo(YMI)
-            With Sy
+            Fi = New System.IO.FileInfo(SavePath)
+            With Fi
                 .CreationTime = Time
                 .LastWriteTime = Time
                 .LastAccessTime = Time
             End With
             ' On success Msg carries the final path, which FreeName may have renumbered. GoDate uses it
             ' to point the row at the copy.
-            Msg = YMI
+            Msg = SavePath
             Return True
         Catch ex As Exception
             Msg = "想定外のエラー"
