@@ -308,7 +308,7 @@ Public Class Form1
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim Ds As Date
         Dim i As Integer
-        Me.Text = "写真の撮影日時変更 " & "Ver1.1.0"
+        Me.Text = SubMo.Ver
         Me.MinimumSize = New Size(600, 470)
         ListNew()
         Ds = Now
@@ -703,8 +703,6 @@ Public Class Form1
             Dim dd2 As Double
             Dim TmpLI As Integer
             Dim TmpHI As Integer
-            Dim tms As String
-            Dim Ems As String
             ' TickCount can be negative, so masking it with Integer.MaxValue clears the sign bit
             ' and the seed is never negative.
             Dim Ra As New Random(Environment.TickCount And Integer.MaxValue)
@@ -799,15 +797,13 @@ Public Class Form1
                     ' 286 seconds.
                     TmpLI = IIf(SubMo.TimeL < SubMo.TimeH, SubMo.TimeL, SubMo.TimeH)
                     TmpHI = IIf(SubMo.TimeL > SubMo.TimeH, SubMo.TimeL, SubMo.TimeH)
-                    Tlen = SubMo.Kanou2()
+                    SubMo.Kanou2()
                     ' The implicit string-to-Date conversion throws on text it cannot parse, and
                     ' the Catch then returns False.
                     h = TMP
                     For i = 1 To j - 1
                         h = h.AddSeconds(Ra.Next(TmpLI, TmpHI))
-                        tms = h.Hour.ToString
-                        Ems = h.Minute.ToString
-                        d2 = SubMo.NextHok(tms, Ems)
+                        d2 = SubMo.NextHok(h.Hour.ToString, h.Minute.ToString)
                         d3 = h.Second.ToString
                         If d2 = "-999" Then
                             SubMo.ErrMsg("撮影可能時間内に収まりませんでした。" & vbLf & "撮影開始を早くするか、スパンを調整してください。")

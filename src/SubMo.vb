@@ -80,7 +80,7 @@ Module SubMo
     ''' </summary>
     Public Function Kanou() As Integer
         ReDim Hok(23, 59)
-        Dim DTA, DTB, DTC, DTD, DTE, DTF As Integer
+        Dim DTA, DTB, DTC, DTD As Integer
         Kanou = 0
         If Val(StTme(0) & StTme(1)) < Val(EdTme(0) & EdTme(1)) Then
             DTA = CInt(Val(StTme(0)))
@@ -160,7 +160,7 @@ Module SubMo
             End If
             For DT = DTStart To 59
                 If Tok(I, DT) = True Then
-                    Return Format(I + "00", "") & ":" & Format(DT, "00")
+                    Return I.ToString & ":" & Format(DT, "00")
                 End If
             Next
         Next
@@ -179,7 +179,7 @@ Module SubMo
             End If
             For DT = DTStart To 59
                 If Hok(I, DT) = True Then
-                    Return Format(I + "00", "") & ":" & Format(DT, "00")
+                    Return I.ToString & ":" & Format(DT, "00")
                 End If
             Next
         Next
@@ -198,7 +198,7 @@ Module SubMo
             End If
             For DT = DTStart To 0 Step -1
                 If Tok(I, DT) = True Then
-                    Return Format(I + "00", "") & ":" & Format(DT, "00")
+                    Return I.ToString & ":" & Format(DT, "00")
                 End If
             Next
         Next
