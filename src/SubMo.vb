@@ -15,7 +15,7 @@ Module SubMo
     Public Hok(23, 59) As Boolean
 
     ''' <summary>
-    ''' Rebuilds Tok as the union of both Ranges ranges, with both ends included. Returns False if
+    ''' Rebuilds Tok as the union of the two ranges in Ranges, with both ends included. Returns False if
     ''' any step throws, e.g. for an hour above 23.
     ''' </summary>
     Public Function MarkRanges() As Boolean
